@@ -1,0 +1,54 @@
+Partial Class frmMainWnd
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents picProdLogo As System.Windows.Forms.PictureBox
+    Friend WithEvents picCompLogo As System.Windows.Forms.PictureBox
+    Friend WithEvents picClose As System.Windows.Forms.PictureBox
+    Friend WithEvents picMin As System.Windows.Forms.PictureBox
+    Friend WithEvents pnlInvest As System.Windows.Forms.Panel
+    Friend WithEvents pnlLogin As System.Windows.Forms.Panel
+    Friend WithEvents pnlPromo As System.Windows.Forms.Panel
+    Friend WithEvents pnlLearn As System.Windows.Forms.Panel
+    Friend WithEvents pnlSysReq As System.Windows.Forms.Panel
+    Friend WithEvents lblQuickLinks As System.Windows.Forms.Label
+    Friend WithEvents pnlQuickLinks As System.Windows.Forms.Panel
+    Friend WithEvents lblInvest As System.Windows.Forms.Label
+    Friend WithEvents pnlLastUpd As System.Windows.Forms.Panel
+    Friend WithEvents lblHelpdesk As System.Windows.Forms.Label
+    Friend WithEvents lblResearch As System.Windows.Forms.Label
+    Friend WithEvents lblOnlineBkOff As System.Windows.Forms.Label
+    Friend WithEvents lblOnlineTrdg As System.Windows.Forms.Label
+    Friend WithEvents lblInvest1 As System.Windows.Forms.Label
+    Friend WithEvents chkRem As System.Windows.Forms.CheckBox
+    Friend WithEvents txtClientCode As System.Windows.Forms.TextBox
+    Friend WithEvents lblClientCode As System.Windows.Forms.Label
+    Friend WithEvents lblClientLogin As System.Windows.Forms.Label
+    Friend WithEvents btnLogin As System.Windows.Forms.Button
+    Friend WithEvents lblProd As System.Windows.Forms.Label
+    Friend WithEvents lblLearnAbt As System.Windows.Forms.Label
+    Friend WithEvents lblInvstHelp As System.Windows.Forms.Label
+    Friend WithEvents lblTaxSvgGuide As System.Windows.Forms.Label
+    Friend WithEvents lblInvstBasics As System.Windows.Forms.Label
+    Friend WithEvents lblSysReq As System.Windows.Forms.Label
+    Friend WithEvents lblLastUpd As System.Windows.Forms.Label
+    Friend WithEvents picOnlineTrdg As System.Windows.Forms.PictureBox
+    Friend WithEvents picHelpdesk As System.Windows.Forms.PictureBox
+    Friend WithEvents picResearch As System.Windows.Forms.PictureBox
+    Friend WithEvents picOnlineBkOff As System.Windows.Forms.PictureBox
+    Friend WithEvents picInvstHelp As System.Windows.Forms.PictureBox
+    Friend WithEvents picTaxSvgGuide As System.Windows.Forms.PictureBox
+    Friend WithEvents picInvstBasics As System.Windows.Forms.PictureBox
+    Friend WithEvents picProd As System.Windows.Forms.PictureBox
+    Friend WithEvents picQuickLinks As System.Windows.Forms.PictureBox
+    Friend WithEvents lblHiClient As System.Windows.Forms.Label
+    Friend WithEvents pnlMsgBox As System.Windows.Forms.Panel
+    Friend WithEvents lblLoginMessages As System.Windows.Forms.Label
+    Friend WithEvents pnlProgress As System.Windows.Forms.Panel
+    Friend WithEvents tabProgress As System.Windows.Forms.TabControl
+    Friend WithEvents tpgClLogin As System.Windows.Forms.TabPage
+    Friend WithEvents tpgClUtility As System.Windows.Forms.TabPage
+    Friend WithEvents tpgOthers As System.Windows.Forms.TabPage
+    Friend WithEvents lblChkConfigStatus As System.Windows.Forms.Label
+    Friend WithEvents lblChkFiles As System.Windows.Forms.Label
+    Friend WithEvents lblChkConfig As System.Windows.Forms.Label
+End Class
