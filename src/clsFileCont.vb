@@ -131,14 +131,14 @@ Public Class clsFileCont
                     RaiseEvent DownloadFailure(m_sFileName)
                     Exit Function
                 End If
-                sPartialFile = m_sFileName & "_old"
+                sPartialFile = sDestnFolder & m_sFileName & "_old"
                 If IO.File.Exists(sPartialFile) Then
                     IO.File.Delete(sPartialFile)
                 End If
                 ' The existing file is renamed aside first so it can be put back if the write
                 ' fails. RenameFile keeps it in the same folder.
                 If IO.File.Exists(sCompleteFile) Then
-                    My.Computer.FileSystem.RenameFile(sCompleteFile, sPartialFile)
+                    My.Computer.FileSystem.RenameFile(sCompleteFile, m_sFileName & "_old")
                 End If
 
                 Try
@@ -147,7 +147,7 @@ Public Class clsFileCont
                     If IO.File.Exists(sCompleteFile) Then
                         IO.File.Delete(sCompleteFile)
                     End If
-                    My.Computer.FileSystem.RenameFile(System.Windows.Forms.Application.StartupPath & "\" & sPartialFile, m_sFileName)
+                    My.Computer.FileSystem.RenameFile(sPartialFile, m_sFileName)
                 End Try
 
                 If IO.File.Exists(sPartialFile) Then

@@ -164,7 +164,7 @@ Partial Public Class frmMainWnd
             FormMoveFunctionality(Me)
 
             strSplashScreen = Application.StartupPath & "\images\"
-            picSplash.Image = Image.FromFile(strSplashScreen & "\splashscreen.jpg")
+            picSplash.Image = Image.FromFile(IO.Path.GetFullPath(strSplashScreen & "\splashscreen.jpg"))
             picSplash.Visible = True
 
             ' One-shot timer: the callback fires once, about 1000 ms after load, on a thread-pool

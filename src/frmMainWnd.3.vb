@@ -340,19 +340,19 @@ Partial Public Class frmMainWnd
                 m_timer = Nothing
                 picSplash.Visible = False
                 Dim sImageFolder As String = Application.StartupPath & "\images\"
-                picProdLogo.Image = System.Drawing.Image.FromFile(sImageFolder & "\mgr.png")
-                picCompLogo.Image = System.Drawing.Image.FromFile(sImageFolder & "\cap.png")
-                picMin.Image = System.Drawing.Image.FromFile(sImageFolder & "\minim.jpg")
-                picClose.Image = System.Drawing.Image.FromFile(sImageFolder & "\close.jpg")
-                picOnlineTrdg.Image = System.Drawing.Image.FromFile(sImageFolder & "\onlinetrdg.png")
-                picOnlineBkOff.Image = System.Drawing.Image.FromFile(sImageFolder & "\onlinebkoff.png")
-                picResearch.Image = System.Drawing.Image.FromFile(sImageFolder & "\research.png")
-                picHelpdesk.Image = System.Drawing.Image.FromFile(sImageFolder & "\helpdesk.png")
-                picProd.Image = System.Drawing.Image.FromFile(sImageFolder & "\products.png")
-                picInvstBasics.Image = System.Drawing.Image.FromFile(sImageFolder & "\investingbasics.png")
-                picTaxSvgGuide.Image = System.Drawing.Image.FromFile(sImageFolder & "\taxsavingguide.png")
-                picInvstHelp.Image = System.Drawing.Image.FromFile(sImageFolder & "\invsthelp.png")
-                picQuickLinks.Image = System.Drawing.Image.FromFile(sImageFolder & "\quicklinks.png")
+                picProdLogo.Image = System.Drawing.Image.FromFile(IO.Path.GetFullPath(sImageFolder & "\mgr.png"))
+                picCompLogo.Image = System.Drawing.Image.FromFile(IO.Path.GetFullPath(sImageFolder & "\cap.png"))
+                picMin.Image = System.Drawing.Image.FromFile(IO.Path.GetFullPath(sImageFolder & "\minim.jpg"))
+                picClose.Image = System.Drawing.Image.FromFile(IO.Path.GetFullPath(sImageFolder & "\close.jpg"))
+                picOnlineTrdg.Image = System.Drawing.Image.FromFile(IO.Path.GetFullPath(sImageFolder & "\onlinetrdg.png"))
+                picOnlineBkOff.Image = System.Drawing.Image.FromFile(IO.Path.GetFullPath(sImageFolder & "\onlinebkoff.png"))
+                picResearch.Image = System.Drawing.Image.FromFile(IO.Path.GetFullPath(sImageFolder & "\research.png"))
+                picHelpdesk.Image = System.Drawing.Image.FromFile(IO.Path.GetFullPath(sImageFolder & "\helpdesk.png"))
+                picProd.Image = System.Drawing.Image.FromFile(IO.Path.GetFullPath(sImageFolder & "\products.png"))
+                picInvstBasics.Image = System.Drawing.Image.FromFile(IO.Path.GetFullPath(sImageFolder & "\investingbasics.png"))
+                picTaxSvgGuide.Image = System.Drawing.Image.FromFile(IO.Path.GetFullPath(sImageFolder & "\taxsavingguide.png"))
+                picInvstHelp.Image = System.Drawing.Image.FromFile(IO.Path.GetFullPath(sImageFolder & "\invsthelp.png"))
+                picQuickLinks.Image = System.Drawing.Image.FromFile(IO.Path.GetFullPath(sImageFolder & "\quicklinks.png"))
                 Dim oSettings As New clsPersistValues(Application.StartupPath & "\TerminalMgr.cfg")
                 ' Only an exact "Y" counts as remembered; any other value, or none, leaves the box
                 ' unchecked.

@@ -13,7 +13,6 @@ Partial Public Class frmMainWnd
     Private Delegate Sub dgSendLoginReq()
     Private Delegate Sub dgOnServerConnect(ByVal nConnected As Boolean)
     Private Delegate Sub dgKillProgBar(ByVal sFile As String, ByVal Product As S.eProduct)
-    Private Delegate Sub dgOnTimerElapsed(ByVal State As Object)
     Private Delegate Sub dgPopupMsg(ByVal sMsg As String)
     Private Delegate Sub dgUpdClName(ByVal sClName As String)
     Private Delegate Sub dgUpdEXETime(ByVal sUpdTime As String)

@@ -24,6 +24,7 @@ Public Class frmProg
                     End If
                     m_sCurrFile = sName
                 End If
+                If Not Visible Then Show()
                 lblProg.Text = "Downloading file " & sName & "..." 'Initializes the progress bar for the current file.
                 ' Maximum is set before Value so the new value falls within range. If iVal exceeds
                 ' iMax, the ProgressBar throws and the error is logged.

@@ -288,7 +288,7 @@ Module mdlClient
     Private cfdBytes() As Byte = New Byte() {}
 
     Private Function IsInsideDir(ByVal sBaseDir As String, ByVal sFileName As String) As Boolean
-        Dim sBase As String = IO.Path.GetFullPath(sBaseDir).TrimEnd("\"c) & "\"
+        Dim sBase As String = IO.Path.GetFullPath(sBaseDir).TrimEnd(IO.Path.DirectorySeparatorChar) & IO.Path.DirectorySeparatorChar
         Dim sFull As String = IO.Path.GetFullPath(IO.Path.Combine(sBase, sFileName))
         Return sFull.StartsWith(sBase, StringComparison.OrdinalIgnoreCase) AndAlso sFull.Length > sBase.Length
     End Function
