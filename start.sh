@@ -4,7 +4,9 @@
 set -e
 here=$(cd "$(dirname "$0")" && pwd)
 dotnet build "$here/TerminalMgrClient.sln" -nologo -v q
-export MONO_IOMAP=all MONO_REGISTRY_PATH="$here/stubs/Registry" PATH="$here/stubs/HostStandIn/bin/Debug/net48:$PATH"
+export MONO_IOMAP=all MONO_REGISTRY_PATH="$here/stubs/Registry"
+# Mono runs a managed program that it finds by name from the working folder, so regedit's stand-in goes there.
+cp "$here/stubs/HostStandIn/bin/Debug/net48/regedit.exe" "$here/src/bin/Debug/net48/"
 mono "$here/stubs/TerminalMgrServer/bin/Debug/net48/TerminalMgrServer.exe" 7070 &
 trap "kill $! 2>/dev/null" EXIT
 cd "$here/src/bin/Debug/net48"

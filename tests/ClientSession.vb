@@ -14,7 +14,6 @@ Public Class ClientSession
     Public ReadOnly Root As String = IO.Path.Combine(IO.Path.GetTempPath(), "tmc-" & Guid.NewGuid.ToString("N"))
     Public ReadOnly Folder As String = IO.Path.Combine(Root, "client")
     Public ReadOnly Data As String = IO.Path.Combine(Root, "data")
-    Public ReadOnly Tools As String = IO.Path.Combine(Root, "tools")
     Public ReadOnly Port As Integer
     Private m_oServer As TcpListener
     Private m_oProc As Process
@@ -24,8 +23,7 @@ Public Class ClientSession
         CopyDir(sBin, Folder, False)
         CopyDir(IO.Path.Combine(sBin, "images"), IO.Path.Combine(Folder, "images"), False)
         CopyDir(IO.Path.Combine(Repo, "stubs", "TerminalMgrServer", "bin", Config(), "net48", "data"), Data, True)
-        IO.Directory.CreateDirectory(Tools)
-        IO.File.Copy(IO.Path.Combine(Repo, "stubs", "HostStandIn", "bin", Config(), "net48", "regedit.exe"), IO.Path.Combine(Tools, "regedit.exe"))
+        IO.File.Copy(IO.Path.Combine(Repo, "stubs", "HostStandIn", "bin", Config(), "net48", "regedit.exe"), IO.Path.Combine(Folder, "regedit.exe"))
         Dim oProbe As New TcpListener(Net.IPAddress.Loopback, 0)
         oProbe.Start()
         Port = CType(oProbe.LocalEndpoint, Net.IPEndPoint).Port
@@ -75,7 +73,6 @@ Public Class ClientSession
         oInfo.RedirectStandardOutput = True
         oInfo.EnvironmentVariables("MONO_IOMAP") = "all"
         oInfo.EnvironmentVariables("MONO_REGISTRY_PATH") = IO.Path.Combine(Repo, "stubs", "Registry")
-        oInfo.EnvironmentVariables("PATH") = Tools & IO.Path.PathSeparator & Environment.GetEnvironmentVariable("PATH")
         m_oProc = Process.Start(oInfo)
         Assert.True(WaitFor("prop picSplash Visible", "False", 20), "the splash did not give way to the main window")
     End Sub
