@@ -29,6 +29,8 @@ Public Class ClientSession
         Port = CType(oProbe.LocalEndpoint, Net.IPEndPoint).Port
         oProbe.Stop()
         IO.File.AppendAllText(CfgPath, vbCrLf & "Port=" & Port & vbCrLf & sCfgLines)
+        Dim sClients As String = IO.Path.Combine(Data, "clients.txt")
+        IO.File.WriteAllText(sClients, IO.File.ReadAllText(sClients).Replace("/tmp/TradeTerminal/Online", IO.Path.Combine(Folder, "Trading", "Online")))
         StartServer()
     End Sub
 

@@ -38,6 +38,7 @@ Public Class SyncTests
 
             ' Up to date: nothing comes down, the product is launched again.
             LoginAndWaitForLaunch(s, 2)
+            Assert.Matches("^Last Updated - \d\d \w{3} \d{4} \(\d\d:\d\d [ap]m\)$", s.Cmd("prop lblLastUpd Text"))
             Assert.Equal("done in 0mins 0secs", s.Cmd("prop lblChkFilesStatus Text"))
             Assert.Equal("done in 0mins 0secs", s.Cmd("prop lblConfFilesStatus Text"))
             s.Cmd("call Close")
