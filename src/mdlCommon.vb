@@ -13,13 +13,13 @@ Module mdlCommon
     Public g_mbsYesNoQues As MsgBoxStyle = MsgBoxStyle.YesNo Or MsgBoxStyle.Question
 
     ''' <summary>
-    ''' The progress window gets its handle on the thread that starts the program, so the
-    ''' socket thread's calls to ShowProg are passed on to that thread.
+    ''' Reading Handle makes the progress window's handle on the thread that starts the program,
+    ''' so the socket thread's calls to ShowProg are passed on to that thread.
     ''' </summary>
     Private Function NewProgForm() As frmProg
         Dim ofrm As New frmProg
         Try
-            ofrm.CreateControl()
+            Dim hWnd As IntPtr = ofrm.Handle
         Catch ex As Exception
             ErrorLog(ex)
         End Try
