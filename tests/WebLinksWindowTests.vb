@@ -31,6 +31,7 @@ Public Class WebLinksWindowTests
         ofrm.Show()
         Application.DoEvents()
         Assert.Equal(New Point(40, 50), ofrm.Location)
+        Assert.Equal(New Size(500, 400), ofrm.Size)
         Dim tab As TabControl = CType(ofrm.Controls("tabForms"), TabControl)
         ofrm.ShowWebPage("http://127.0.0.1/a")
         ofrm.ShowWebPage("http://127.0.0.1/b")
