@@ -264,10 +264,6 @@ Namespace C1.Win.C1FlexGrid
         ''' The cell's rectangle in client coordinates, below the rows scrolled away.
         ''' </summary>
         Public Function GetCellRect(ByVal iRow As Integer, ByVal iCol As Integer, ByVal bShow As Boolean) As Rectangle
-            If bShow AndAlso m_vsb.Visible Then
-                If iRow < m_vsb.Value Then ScrollTo(iRow)
-                If iRow >= m_vsb.Value + VisibleRows() Then ScrollTo(iRow - VisibleRows() + 1)
-            End If
             Dim iLeft As Integer = 0
             For i As Integer = 0 To iCol - 1
                 iLeft += m_oCols(i).m_iWidth
@@ -311,11 +307,6 @@ Namespace C1.Win.C1FlexGrid
         Private Sub m_vsb_ValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles m_vsb.ValueChanged
             Invalidate()
             RaiseEvent AfterScroll(Me, New RangeEventArgs)
-        End Sub
-
-        Protected Overrides Sub OnMouseWheel(ByVal e As MouseEventArgs)
-            MyBase.OnMouseWheel(e)
-            If m_vsb.Visible Then ScrollTo(m_vsb.Value - Math.Sign(e.Delta))
         End Sub
 
         Protected Overrides Sub OnResize(ByVal e As EventArgs)
