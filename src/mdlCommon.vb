@@ -35,12 +35,7 @@ Module mdlCommon
         Try
             Dim oReq As New FileSyncRequest
             oReq.Product = LoginResponse.Product
-            Dim sDir As String = Application.StartupPath & "\Downloads\" & LoginResponse.Product.ToString
-            If IO.Directory.Exists(sDir) Then
-                For Each sFile As String In IO.Directory.GetFiles(sDir)
-                    oReq.FileList &= IO.Path.GetFileName(sFile) & "|" & IO.File.GetLastWriteTimeUtc(sFile).Ticks & vbLf
-                Next
-            End If
+            oReq.FileList = ClientServer.mdlCommon.FileList(Application.StartupPath & "\Downloads\" & LoginResponse.Product.ToString)
             SendMsg2Server(ClientServer.mdlCommon.Struct2Bytes(oReq), MessageCodes.FileSyncReq)
         Catch ex As Exception
             ErrorLog(ex)

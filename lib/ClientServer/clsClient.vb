@@ -137,14 +137,8 @@ Public Class clsClient
     Private Sub SendUpdateReq()
         Try
             Dim oReq As New FileSyncRequest
-            For Each sFile As String In IO.Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory)
-                oReq.FileList &= IO.Path.GetFileName(sFile) & "|" & IO.File.GetLastWriteTimeUtc(sFile).Ticks & vbLf
-            Next
-            Dim btPayload() As Byte = Struct2Bytes(oReq)
-            Dim oHead As New MSG_HEADER
-            oHead.MsgCd = MessageCodes.UpdateReq
-            oHead.MsgLen = CUShort(btPayload.Length + Runtime.InteropServices.Marshal.SizeOf(oHead))
-            SendFromQueue(AddUp(Struct2Bytes(oHead), btPayload))
+            oReq.FileList = FileList(AppDomain.CurrentDomain.BaseDirectory)
+            SendFromQueue(AddHeader(MessageCodes.UpdateReq, Struct2Bytes(oReq)))
         Catch ex As Exception
             ErrorLog(ex)
         End Try

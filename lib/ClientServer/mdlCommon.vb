@@ -65,6 +65,36 @@ Public Module mdlCommon
     End Function
 
     ' ===================================================================
+    ' NAME: AddHeader
+    ' Purpose: The whole message: a MSG_HEADER (MsgLen counts both) followed by the payload
+    ' ===================================================================
+    Public Function AddHeader(ByVal MsgCd As UInt16, ByVal btPayload() As Byte) As Byte()
+        Dim oHead As New MSG_HEADER
+        oHead.MsgCd = MsgCd
+        oHead.MsgLen = CUShort(btPayload.Length + Marshal.SizeOf(oHead))
+        Return AddUp(Struct2Bytes(oHead), btPayload)
+    End Function
+
+    ' ===================================================================
+    ' NAME: FileList
+    ' Purpose: The files a folder holds, one "name|last write time (UTC ticks)" line each,
+    '          as a FileSyncRequest carries them; empty for a folder that is missing
+    ' ===================================================================
+    Public Function FileList(ByVal sFolder As String) As String
+        Dim sList As String = String.Empty
+        Try
+            If IO.Directory.Exists(sFolder) Then
+                For Each sFile As String In IO.Directory.GetFiles(sFolder)
+                    sList &= IO.Path.GetFileName(sFile) & "|" & IO.File.GetLastWriteTimeUtc(sFile).Ticks & vbLf
+                Next
+            End If
+        Catch ex As Exception
+            ErrorLog(ex)
+        End Try
+        Return sList
+    End Function
+
+    ' ===================================================================
     ' NAME: ReadMsg
     ' Purpose: Reads one whole message from the stream: its code and its payload.
     '          Nothing when the other side has closed the connection.

@@ -182,10 +182,7 @@ Public Module mdlServer
     End Sub
 
     Private Sub Send(ByVal oStream As NetworkStream, ByVal MsgCd As MessageCodes, ByVal btPayload() As Byte)
-        Dim oHead As New ClientServer.MSG_HEADER
-        oHead.MsgCd = MsgCd
-        oHead.MsgLen = CUShort(btPayload.Length + Runtime.InteropServices.Marshal.SizeOf(oHead))
-        Dim btMsg() As Byte = AddUp(Struct2Bytes(oHead), btPayload)
+        Dim btMsg() As Byte = AddHeader(MsgCd, btPayload)
         oStream.Write(btMsg, 0, btMsg.Length)
     End Sub
 End Module
