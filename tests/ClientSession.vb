@@ -84,26 +84,48 @@ Public Class ClientSession
         Return m_oProc.StandardOutput.ReadLine()
     End Function
 
-    Public Function WaitFor(ByVal sCommand As String, ByVal sExpected As String, Optional ByVal iSeconds As Integer = 15) As Boolean
+    ''' <summary>
+    ''' Asks again every 200 ms until fnDone is true or the seconds have passed; fnDone's last answer.
+    ''' </summary>
+    Public Shared Function WaitUntil(ByVal fnDone As Func(Of Boolean), Optional ByVal iSeconds As Integer = 15) As Boolean
         Dim stEnd As DateTime = Now.AddSeconds(iSeconds)
-        Do
-            If Cmd(sCommand) = sExpected Then Return True
+        Do Until fnDone()
+            If Now > stEnd Then Return False
             Threading.Thread.Sleep(200)
-        Loop While Now < stEnd
-        Return False
+        Loop
+        Return True
+    End Function
+
+    Public Function WaitFor(ByVal sCommand As String, ByVal sExpected As String, Optional ByVal iSeconds As Integer = 15) As Boolean
+        Return WaitUntil(Function() Cmd(sCommand) = sExpected, iSeconds)
+    End Function
+
+    ''' <summary>
+    ''' Waits for the answer to sCommand to differ from sFrom and returns it.
+    ''' </summary>
+    Public Function WaitForChange(ByVal sCommand As String, ByVal sFrom As String) As String
+        Dim sValue As String = sFrom
+        WaitUntil(Function()
+                      sValue = Cmd(sCommand)
+                      Return sValue <> sFrom
+                  End Function)
+        Return sValue
     End Function
 
     ''' <summary>
     ''' Waits for a message box, answers it and returns its text.
     ''' </summary>
-    Public Function Answer(ByVal sButton As String, Optional ByVal iSeconds As Integer = 15) As String
-        Dim stEnd As DateTime = Now.AddSeconds(iSeconds)
-        Do
-            Dim sText As String = Cmd("msgbox " & sButton)
-            If sText <> "none" Then Return sText
-            Threading.Thread.Sleep(200)
-        Loop While Now < stEnd
-        Return "none"
+    Public Function Answer(ByVal sButton As String) As String
+        Return WaitForChange("msgbox " & sButton, "none")
+    End Function
+
+    ''' <summary>
+    ''' How often sPattern stands in a file of the client's folder; 0 while the file is missing.
+    ''' </summary>
+    Public Function Count(ByVal sFile As String, ByVal sPattern As String) As Integer
+        Dim sPath As String = IO.Path.Combine(Folder, sFile)
+        If Not IO.File.Exists(sPath) Then Return 0
+        Return Text.RegularExpressions.Regex.Matches(IO.File.ReadAllText(sPath), sPattern).Count
     End Function
 
     Public Sub Login(ByVal sCode As String)

@@ -3,12 +3,6 @@
 ''' </summary>
 Public Class ReconnectUpdateTests
 
-    Private Shared Function Logins(ByVal s As ClientSession) As Integer
-        Dim sLog As String = IO.Path.Combine(s.Folder, "AppLog.txt")
-        If Not IO.File.Exists(sLog) Then Return 0
-        Return Text.RegularExpressions.Regex.Matches(IO.File.ReadAllText(sLog), "Recd LoginResp").Count
-    End Function
-
     <Fact>
     Public Sub ServerDropped_ClientLogsInAgainWhenItIsBack()
         Using s As New ClientSession()
@@ -18,11 +12,8 @@ Public Class ReconnectUpdateTests
             s.StopServer()
             Assert.Equal("Server not available. Could not establish connection", s.Answer("OK"))
             s.StartServer()
-            Dim stEnd As DateTime = Now.AddSeconds(15)
-            Do While Logins(s) < 2 AndAlso Now < stEnd
-                Threading.Thread.Sleep(200)
-            Loop
-            Assert.Equal(2, Logins(s))
+            ClientSession.WaitUntil(Function() s.Count("AppLog.txt", "Recd LoginResp") >= 2)
+            Assert.Equal(2, s.Count("AppLog.txt", "Recd LoginResp"))
             Assert.True(s.WaitFor("prop pnlProgress Visible", "True"))
             s.Cmd("click lblTestConn")
             Assert.True(s.WaitFor("prop lblBlank Text", "Server Connected"))
@@ -42,7 +33,7 @@ Public Class ReconnectUpdateTests
             Assert.True(s.Exited)
             Assert.Equal(IO.File.ReadAllText(sNewer), IO.File.ReadAllText(IO.Path.Combine(s.Folder, "TerminalMgrClient.exe.config")))
             Assert.Contains(" - Downloaded TerminalMgrClient.exe.config", IO.File.ReadAllText(IO.Path.Combine(s.Folder, "EXEDownloadLog.txt")))
-            Assert.Equal(0, Logins(s))
+            Assert.Equal(0, s.Count("AppLog.txt", "Recd LoginResp"))
         End Using
     End Sub
 End Class

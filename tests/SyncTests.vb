@@ -5,20 +5,14 @@ Imports Structures.mdlCustom
 ''' </summary>
 Public Class SyncTests
 
-    Private Shared Function LaunchLines(ByVal s As ClientSession) As Integer
-        Dim sLog As String = IO.Path.Combine(s.Folder, "Trading", "Online", "TradeTerminal.exe.log")
-        Return If(IO.File.Exists(sLog), IO.File.ReadAllLines(sLog).Length, 0)
-    End Function
+    Private Const LAUNCH_LOG As String = "Trading/Online/TradeTerminal.exe.log"
 
     Private Shared Sub LoginAndWaitForLaunch(ByVal s As ClientSession, ByVal iLaunches As Integer)
         s.Launch()
         s.Login("C1001")
         Assert.True(s.WaitFor("prop lblLaunchStatus Text", "Launched"))
-        Dim stEnd As DateTime = Now.AddSeconds(10)
-        Do While LaunchLines(s) < iLaunches AndAlso Now < stEnd
-            Threading.Thread.Sleep(200)
-        Loop
-        Assert.Equal(iLaunches, LaunchLines(s))
+        ClientSession.WaitUntil(Function() s.Count(LAUNCH_LOG, "TradeTerminal.exe") >= iLaunches)
+        Assert.Equal(iLaunches, s.Count(LAUNCH_LOG, "TradeTerminal.exe"))
     End Sub
 
     <Fact>

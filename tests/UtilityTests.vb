@@ -58,7 +58,7 @@ Public Class UtilityTests
             Assert.Equal("4", s.Cmd("prop lblNet Text"))
             s.Cmd("click lblCPUUtil")
             Assert.True(s.WaitFor("prop lblBlank Text", "getting..."))
-            Assert.Matches("^CPU Utilization: [0-9.]+%$", WaitForChange(s, "prop lblBlank Text", "getting..."))
+            Assert.Matches("^CPU Utilization: [0-9.]+%$", s.WaitForChange("prop lblBlank Text", "getting..."))
             s.Cmd("click lblUninstall")
             Assert.Equal("Are you sure you want to uninstall the software?", s.Answer("No"))
             s.StopServer()
@@ -68,38 +68,20 @@ Public Class UtilityTests
         End Using
     End Sub
 
-    Private Shared Function WaitForChange(ByVal s As ClientSession, ByVal sCommand As String, ByVal sFrom As String) As String
-        Dim sValue As String = sFrom
-        Dim stEnd As DateTime = Now.AddSeconds(15)
-        Do While sValue = sFrom AndAlso Now < stEnd
-            Threading.Thread.Sleep(200)
-            sValue = s.Cmd(sCommand)
-        Loop
-        Return sValue
-    End Function
-
     <Fact>
     Public Sub WebLink_HandsConfiguredAddressOn_OnlyWhenNamed()
         Using s As New ClientSession("Research=")
             s.Launch()
-            Dim sLog As String = IO.Path.Combine(s.Folder, "ErrorLog.txt")
-            Dim iBefore As Integer = Shows(sLog)
+            Const SHOWN As String = "at TerminalMgrClient.frmMainWnd.ShowWebPage"
+            Dim iBefore As Integer = s.Count("ErrorLog.txt", SHOWN)
             s.Cmd("click picResearch")
             s.Cmd("click lblOnlineTrdg")
-            Dim stEnd As DateTime = Now.AddSeconds(10)
-            Do While Shows(sLog) = iBefore AndAlso Now < stEnd
-                Threading.Thread.Sleep(200)
-            Loop
+            ClientSession.WaitUntil(Function() s.Count("ErrorLog.txt", SHOWN) > iBefore, 10)
             ' OnlineTrading's address reached Process.Start (which can't open a URL under Mono);
             ' Research has none and was not handed on.
-            Assert.Equal(iBefore + 1, Shows(sLog))
+            Assert.Equal(iBefore + 1, s.Count("ErrorLog.txt", SHOWN))
         End Using
     End Sub
-
-    Private Shared Function Shows(ByVal sLog As String) As Integer
-        If Not IO.File.Exists(sLog) Then Return 0
-        Return Text.RegularExpressions.Regex.Matches(IO.File.ReadAllText(sLog), "at TerminalMgrClient.frmMainWnd.ShowWebPage").Count
-    End Function
 
     <Fact>
     Public Sub NetSpeedAndBandwidth_ShowRateOfGoogleDownload()
@@ -112,9 +94,9 @@ Public Class UtilityTests
         Try
             Using s As ClientSession = LoggedIn()
                 s.Cmd("call NetSpeed")
-                Assert.Matches("^[0-9.]+ kbps$", WaitForChange(s, "prop lblKbps Text", s.Cmd("prop lblKbps Text")))
+                Assert.Matches("^[0-9.]+ kbps$", s.WaitForChange("prop lblKbps Text", s.Cmd("prop lblKbps Text")))
                 s.Cmd("click lblBWidthNotif")
-                Assert.Matches("^[0-9.]+ kbps$", WaitForChange(s, "prop lblBlank Text", "...getting Bandwidth usage..."))
+                Assert.Matches("^[0-9.]+ kbps$", s.WaitForChange("prop lblBlank Text", "...getting Bandwidth usage..."))
             End Using
         Finally
             oWeb.Stop()
