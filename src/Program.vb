@@ -27,7 +27,7 @@ Friend NotInheritable Class clsProgram
             End If
         Catch ex As Exception
             ClassLibrary.mdlCommon.ErrorLog(ex)
-            If g_ofrmMainWnd.IsDisposed Then
+            If g_ofrmMainWnd Is Nothing OrElse g_ofrmMainWnd.IsDisposed Then
                 Exit Sub 'IF the Exception due to closure of Form then No Issue
             End If
         End Try

@@ -73,10 +73,10 @@ Public Class clsFileCont
             ' name given to the constructor. The two must match for the data to be found.
             If m_ht.Contains(stFileContent.FileName) Then
                 stFilePacket = CType(m_ht(stFileContent.FileName), stFilePacket)
-                stFilePacket.al.Add(stFileContent) 'Add To ArrayList
-                ' A repeated SeqNo makes SortedList.Add throw. The error is logged and that
-                ' chunk's bytes are not added to BytesRecd.
+                ' A repeated SeqNo makes SortedList.Add throw before the chunk is counted. The
+                ' error is logged and that chunk is dropped.
                 stFilePacket.sl.Add(stFileContent.SeqNo, stFileContent.FileContent)
+                stFilePacket.al.Add(stFileContent) 'Add To ArrayList
                 m_ht(stFileContent.FileName) = stFilePacket
                 RaiseEvent ShowProgress(m_sFileName, stFilePacket.al.Count)
             Else
@@ -119,7 +119,7 @@ Public Class clsFileCont
             Dim sPartialFile As String, sCompleteFile As String
             aData = GetAllBytes(m_sFileName, New String() {})
 
-            ' An empty array means no chunks arrived or a SeqNo is missing.
+            ' An empty array means no chunks arrived or a chunk is missing.
             If aData.Length > 0 Then
                 If (Not sDestnFolder.EndsWith("\")) Then
                     sDestnFolder &= "\"
@@ -166,8 +166,8 @@ Public Class clsFileCont
     End Function
 
     ''' <summary>
-    ''' Returns the chunks joined in SeqNo order, or an empty array if there are none or the
-    ''' sequence has a gap.
+    ''' Returns the chunks joined in SeqNo order, or an empty array if there are none, the
+    ''' sequence has a gap or the last chunk is missing.
     ''' </summary>
     Public Function GetAllBytes(ByVal sFile As String, ByRef aSeq() As String) As Byte()
         Dim stFilePacket As stFilePacket
@@ -201,6 +201,7 @@ Public Class clsFileCont
             System.Threading.Monitor.Exit(m_ht)
         Catch ex As Exception
             ErrorLog(ex)
+            GetAllBytes = New Byte() {}
             m_bInProcess = False
             System.Threading.Monitor.Exit(m_ht)
         End Try

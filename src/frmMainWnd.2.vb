@@ -198,6 +198,7 @@ Partial Public Class frmMainWnd
 
             oKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\NET Framework Setup\NDP")
             strNetKey = oKey.GetSubKeyNames()
+            oKey.Close()
             ' Takes the last subkey name under NDP and drops its first character before parsing,
             ' so "v3.5" becomes 3.5. Invariant culture keeps "." as the decimal separator on any
             ' locale. A name that does not parse as a number, or a missing NDP key, throws, and

@@ -67,8 +67,10 @@ Partial Public Class frmMainWnd
             e.Graphics.DrawRectangle(Pens.Black, 0, 0, Width - 1, Height - 1)
             Dim penBlue As New Pen(Color.FromArgb(14, 83, 157), 6)
             e.Graphics.DrawRectangle(penBlue, 4, 4, Width - 8, Height - 8)
+            penBlue.Dispose()
             penBlue = New Pen(Color.FromArgb(248, 158, 55), 6)
             e.Graphics.DrawRectangle(penBlue, 9, 9, Width - 19, Height - 19)
+            penBlue.Dispose()
         Catch ex As Exception
             ErrorLog(ex)
         End Try
@@ -154,10 +156,11 @@ Partial Public Class frmMainWnd
 
                 For Each PC In PCs.Get()
                     Try
-                        ' Each product's failure is swallowed on its own, so one failed Uninstall
+                        ' Each product's failure is logged on its own, so one failed Uninstall
                         ' does not stop the loop over the rest.
                         If PC("Name").ToString = sAppName Then sTest = PC.InvokeMethod("Uninstall", Nothing)
                     Catch ex As Exception
+                        ErrorLog(ex)
                     End Try
                 Next
 
@@ -484,15 +487,16 @@ Partial Public Class frmMainWnd
                 End If
                 UpdStatus("lblChkFilesStatus", "..in Progress")
                 Dim sKey As String = sFile
-                Dim newRow As C1.Win.C1FlexGrid.Row = cfgProgress.Rows.Add
+                Dim newRow As C1.Win.C1FlexGrid.Row
                 Dim pgb As HostedProgBar
-                ' A file already seen reuses its progress bar, but a new grid row is still added
-                ' on every call.
+                ' A file already seen reuses its progress bar and its grid row.
                 If Not m_ProgBars.Contains(sKey) Then
+                    newRow = cfgProgress.Rows.Add
                     pgb = New HostedProgBar(cfgProgress, New ProgressBar, newRow.Index, 2, sKey)
                     m_ProgBars.Add(pgb, sKey)
                 Else
                     pgb = m_ProgBars(sKey)
+                    newRow = pgb.Row
                 End If
                 pgb.Maximum = iTotal
                 pgb.Minimum = 1

@@ -116,10 +116,9 @@ Partial Public Class frmMainWnd
                         g_AppLog.Add(Now.ToString("HH:mm:ss.fff") & "| Recd all files. Now starting Unzip process")
 
                         stNow = Now
-                        ' Elapsed time since m_stTime; 125.6 s gives 2 mins 6 secs. CInt rounds
-                        ' the seconds, so 59.6 s shows 0 mins 60 secs.
+                        ' Elapsed time since m_stTime; 125.6 s gives 2 mins 5 secs.
                         nMin = Math.Floor(stNow.Subtract(m_stTime).TotalMinutes)
-                        nSec = CInt(stNow.Subtract(m_stTime).TotalSeconds) - (nMin * 60)
+                        nSec = Math.Floor(stNow.Subtract(m_stTime).TotalSeconds) - (nMin * 60)
 
                         g_ofrmMainWnd.UpdStatus("lblChkFilesStatus", "done in " & nMin & "mins " & nSec & "secs")
                         ' Runs on the UI thread, because this branch is only reached after

@@ -70,7 +70,7 @@ Public Class SyncTests
     End Function
 
     <Fact>
-    Public Sub FileCont_JoinsChunksInSeqOrder_RefusesAGap_ReplacesRepeatedly()
+    Public Sub FileCont_JoinsChunksInSeqOrder_RefusesAnIncompleteFile_ReplacesRepeatedly()
         Dim sDir As String = IO.Path.Combine(IO.Path.GetTempPath(), "tmc-" & Guid.NewGuid.ToString("N"))
         IO.Directory.CreateDirectory(sDir)
         Try
@@ -90,6 +90,21 @@ Public Class SyncTests
             oCont.Add(Chunk("b.bin", 2, btData, True))
             oCont.WriteFile(sDir)
             Assert.False(IO.File.Exists(IO.Path.Combine(sDir, "b.bin")))
+
+            ' The last chunk missing: nothing is written.
+            oCont = New TerminalMgrClient.clsFileCont("c.bin")
+            oCont.Add(Chunk("c.bin", 0, btData, False))
+            oCont.Add(Chunk("c.bin", 1, btData, True))
+            oCont.WriteFile(sDir)
+            Assert.False(IO.File.Exists(IO.Path.Combine(sDir, "c.bin")))
+
+            ' A chunk that comes twice is joined once.
+            oCont = New TerminalMgrClient.clsFileCont("d.bin")
+            For Each iSeq As Integer In {0, 1, 1, 2}
+                oCont.Add(Chunk("d.bin", iSeq, btData, iSeq = 2))
+            Next
+            oCont.WriteFile(sDir)
+            Assert.Equal(btData, IO.File.ReadAllBytes(IO.Path.Combine(sDir, "d.bin")))
 
             ' The same file written again and again replaces the last copy and leaves no _old.
             For iRound As Integer = 1 To 3
