@@ -1,23 +1,3 @@
-Imports System.Net.Sockets
-Imports System.Threading
-Imports System.Runtime.InteropServices
-Imports Microsoft.Win32
-Imports System.Management
-Imports Structures
-Imports System
-Imports System.Data.SqlClient
-Imports System.Security.Cryptography
-Imports C1.Util
-Imports C1.Win.C1FlexGrid
-Imports C1.C1Zip
-Imports System.Windows.Forms
-Imports System.ServiceProcess
-Imports ClientServer
-Imports System.Net.Mail
-Imports System.Security.Cryptography.X509Certificates
-Imports Microsoft.VisualBasic.Collection
-Imports ClassLibrary
-
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class frmMainWnd
     Inherits System.Windows.Forms.Form
