@@ -137,7 +137,7 @@ Partial Public Class frmMainWnd
         End Try
     End Sub
 
-    Private Sub frmServer_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmMainWnd_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Dim oCfgVal As ClassLibrary.clsPersistValues
         Dim strRem As String
         Try
@@ -184,12 +184,12 @@ Partial Public Class frmMainWnd
     Private Sub SetCompatiblity(ByVal state As Object)
         Dim oKey As RegistryKey
         Dim dNet As Double
-        Dim strKey As String
+        Dim strProcArch As String
         Dim strNetKey() As String
 
         Try
             lblSP.Text = Environment.OSVersion.ServicePack
-            strKey = GetEnvironmentVariable("PROCESSOR_ARCHITECTURE")
+            strProcArch = GetEnvironmentVariable("PROCESSOR_ARCHITECTURE")
 
             lblOS.Text = My.Computer.Info.OSFullName
             ' Bytes to megabytes, rounded to a whole number: 4294967296 / 1024 / 1024 gives "4096
@@ -208,7 +208,7 @@ Partial Public Class frmMainWnd
 
             lblProcessor.Text = SendBackProcessorName()
             ' Appends the PROCESSOR_ARCHITECTURE value read above to the processor name.
-            lblProcessor.Text = lblProcessor.Text & " " & strKey
+            lblProcessor.Text = lblProcessor.Text & " " & strProcArch
 
         Catch ex As Exception
             ErrorLog(ex)

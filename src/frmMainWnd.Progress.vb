@@ -138,13 +138,12 @@ Partial Public Class frmMainWnd
     ' Purpose:   cehck if all files downloaded
     ' ===================================================================
     Private Function AllFilesDownloaded() As Boolean
-        ' bRet True means at least one file is still pending.
-        Dim bRet As Boolean = False
+        Dim bPending As Boolean = False
         Try
             'Check if any file in the list is still pending.
             For Each ItemCol As DictionaryEntry In m_htFileDwnldStatus
                 If CType(ItemCol.Value, Boolean) = True Then
-                    bRet = True
+                    bPending = True
                     Exit For
                 End If
             Next
@@ -152,7 +151,7 @@ Partial Public Class frmMainWnd
             ' Returns True only when the server has sent all files and nothing is pending. An
             ' empty table counts as complete. If an exception is logged, the function returns
             ' False.
-            If m_bSentAllFiles = True AndAlso bRet = False Then Return True Else Return False
+            If m_bSentAllFiles = True AndAlso bPending = False Then Return True Else Return False
         Catch ex As Exception
             ErrorLog(ex)
         End Try

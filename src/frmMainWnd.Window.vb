@@ -9,17 +9,17 @@ Partial Public Class frmMainWnd
         Try
             Dim search As New Management.ManagementObjectSearcher("SELECT * FROM Win32_Processor")
             Dim info As Management.ManagementObject
-            Dim spprocessor As String = Nothing
+            Dim sProcessor As String = Nothing
 
             ' With several processor entries the last non-null name wins. The method returns
             ' Nothing if none is found or if WMI throws.
             For Each info In search.Get()
                 If Not info("name") Is Nothing Then
-                    spprocessor = info("name").ToString
+                    sProcessor = info("name").ToString
                 End If
             Next
 
-            Return spprocessor
+            Return sProcessor
         Catch ex As Exception
             ErrorLog(ex)
             Return Nothing
@@ -65,12 +65,12 @@ Partial Public Class frmMainWnd
             ' side of its rectangle. The offsets (0, 4, 9) stack the black, blue and orange frames
             ' inward from the edge.
             e.Graphics.DrawRectangle(Pens.Black, 0, 0, Width - 1, Height - 1)
-            Dim penBlue As New Pen(Color.FromArgb(14, 83, 157), 6)
-            e.Graphics.DrawRectangle(penBlue, 4, 4, Width - 8, Height - 8)
-            penBlue.Dispose()
-            penBlue = New Pen(Color.FromArgb(248, 158, 55), 6)
-            e.Graphics.DrawRectangle(penBlue, 9, 9, Width - 19, Height - 19)
-            penBlue.Dispose()
+            Dim oPen As New Pen(Color.FromArgb(14, 83, 157), 6)
+            e.Graphics.DrawRectangle(oPen, 4, 4, Width - 8, Height - 8)
+            oPen.Dispose()
+            oPen = New Pen(Color.FromArgb(248, 158, 55), 6)
+            e.Graphics.DrawRectangle(oPen, 9, 9, Width - 19, Height - 19)
+            oPen.Dispose()
         Catch ex As Exception
             ErrorLog(ex)
         End Try
@@ -149,16 +149,16 @@ Partial Public Class frmMainWnd
                 Dim sAppName As String = Application.ProductName
                 ' WMI lookup of installed MSI products whose Name equals this application's
                 ' product name.
-                Dim PCs As New Management.ManagementObjectSearcher(Convert.ToString("SELECT * FROM Win32_Product WHERE Name = '") & sAppName & "'")
-                Dim PC As Management.ManagementObject
+                Dim oSearcher As New Management.ManagementObjectSearcher(Convert.ToString("SELECT * FROM Win32_Product WHERE Name = '") & sAppName & "'")
+                Dim oProduct As Management.ManagementObject
                 Dim sTest As Object
 
 
-                For Each PC In PCs.Get()
+                For Each oProduct In oSearcher.Get()
                     Try
                         ' Each product's failure is logged on its own, so one failed Uninstall
                         ' does not stop the loop over the rest.
-                        If PC("Name").ToString = sAppName Then sTest = PC.InvokeMethod("Uninstall", Nothing)
+                        If oProduct("Name").ToString = sAppName Then sTest = oProduct.InvokeMethod("Uninstall", Nothing)
                     Catch ex As Exception
                         ErrorLog(ex)
                     End Try
@@ -380,9 +380,9 @@ Partial Public Class frmMainWnd
             If Me.InvokeRequired Then
                 Me.Invoke(New dgSendLoginReq(AddressOf SendLoginReq))
             Else
-                Dim bLogin As New Structures.mdlCustom.LoginRequest
-                bLogin.ClientCode = txtClientCode.Text.Trim
-                SendMsg2Server(ClientServer.mdlCommon.Struct2Bytes(bLogin), Structures.mdlCustom.MessageCodes.Login)
+                Dim stLoginReq As New Structures.mdlCustom.LoginRequest
+                stLoginReq.ClientCode = txtClientCode.Text.Trim
+                SendMsg2Server(ClientServer.mdlCommon.Struct2Bytes(stLoginReq), Structures.mdlCustom.MessageCodes.Login)
             End If
         Catch ex As Exception
             ErrorLog(ex)
