@@ -32,7 +32,6 @@ Public Class clsFileCont
         m_iBytesRecd = 0
         m_sFileName = sFile
 
-        m_ht = New Hashtable
         m_alQueue = New ArrayList
     End Sub
 

@@ -44,7 +44,7 @@ Partial Public Class frmMainWnd
                 nRow = cfgProgress.FindRow(sFile, 0, 0, False)
                 ' Size shown is iValue * 8000 / 1024, for example 128 gives 1000.0 kb; a value of
                 ' 0 shows ".0 kb" under the "#.0" format.
-                If nRow <> -1 Then cfgProgress.Item(nRow, 1) = (((iValue * 8000) / 1024)).ToString("#.0") & " kb" 'Updates the File Size.
+                If nRow <> -1 Then cfgProgress.Item(nRow, 1) = (iValue * 8000 / 1024).ToString("#.0") & " kb" 'Updates the File Size.
             End If
 
         Catch ex As Exception

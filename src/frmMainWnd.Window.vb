@@ -138,7 +138,7 @@ Partial Public Class frmMainWnd
             ' Infinity rather than an exception.
             DownloadRate = (FileData.Length / 1024) / (DownloadEndTime - DownloadStartTime).TotalSeconds
             DownloadRate = Math.Round(DownloadRate, 2)
-            lblBlank.Text = "" & DownloadRate & " " & "kbps"
+            lblBlank.Text = DownloadRate & " kbps"
         Catch ex As Exception
             ErrorLog(ex)
         End Try
@@ -149,16 +149,15 @@ Partial Public Class frmMainWnd
                 Dim sAppName As String = Application.ProductName
                 ' WMI lookup of installed MSI products whose Name equals this application's
                 ' product name.
-                Dim oSearcher As New Management.ManagementObjectSearcher(Convert.ToString("SELECT * FROM Win32_Product WHERE Name = '") & sAppName & "'")
+                Dim oSearcher As New Management.ManagementObjectSearcher("SELECT * FROM Win32_Product WHERE Name = '" & sAppName & "'")
                 Dim oProduct As Management.ManagementObject
-                Dim sTest As Object
 
 
                 For Each oProduct In oSearcher.Get()
                     Try
                         ' Each product's failure is logged on its own, so one failed Uninstall
                         ' does not stop the loop over the rest.
-                        If oProduct("Name").ToString = sAppName Then sTest = oProduct.InvokeMethod("Uninstall", Nothing)
+                        If oProduct("Name").ToString = sAppName Then oProduct.InvokeMethod("Uninstall", Nothing)
                     Catch ex As Exception
                         ErrorLog(ex)
                     End Try
@@ -280,14 +279,14 @@ Partial Public Class frmMainWnd
             If sURL <> String.Empty Then
                 Cursor = Cursors.AppStarting
                 If sBrowser.ToUpper = "DEFAULT" Then
-                    Dim oProc As Process = Process.Start(sURL)
+                    Process.Start(sURL)
                 Else
                     ' If the named browser cannot be started, the URL is opened with the system's
                     ' default handler instead.
                     Try
-                        Dim oProc As Process = Process.Start(sBrowser, sURL)
+                        Process.Start(sBrowser, sURL)
                     Catch ex As Exception
-                        Dim oProc As Process = Process.Start(sURL)
+                        Process.Start(sURL)
                     End Try
                 End If
             End If
@@ -341,7 +340,6 @@ Partial Public Class frmMainWnd
                 ' The reference to the timer is dropped here; the splash is shown only until this
                 ' first tick.
                 m_timer = Nothing
-                picSplash.Visible = False
                 Dim sImageFolder As String = Application.StartupPath & "\images\"
                 picProdLogo.Image = System.Drawing.Image.FromFile(IO.Path.GetFullPath(sImageFolder & "\mgr.png"))
                 picCompLogo.Image = System.Drawing.Image.FromFile(IO.Path.GetFullPath(sImageFolder & "\cap.png"))

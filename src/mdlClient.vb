@@ -96,8 +96,7 @@ Module mdlClient
 
     Private Sub g_oClient_RestartApp() Handles g_oClient.RestartApp
         Try
-            Dim iTemp As Integer = If(g_ofrmProg Is Nothing OrElse g_ofrmProg.IsDisposed, 0, 1)
-            If iTemp Then g_ofrmProg.ShowFinalUpdate()
+            If Not (g_ofrmProg Is Nothing OrElse g_ofrmProg.IsDisposed) Then g_ofrmProg.ShowFinalUpdate()
             MsgBox("New version downloaded. Application will shut down now" & vbCrLf & _
                    "Please restart Application after that")
             Application.Exit()
@@ -127,8 +126,7 @@ Module mdlClient
         Try
             gblvar.ServerConnected = False
             If Not gblvar.AppClosing Then
-                Dim iTemp As Integer = If(g_ofrmMainWnd Is Nothing OrElse g_ofrmMainWnd.IsDisposed, 0, 1)
-                If iTemp Then g_ofrmMainWnd.OnServerConnect(False)
+                If Not (g_ofrmMainWnd Is Nothing OrElse g_ofrmMainWnd.IsDisposed) Then g_ofrmMainWnd.OnServerConnect(False)
             End If
         Catch ex As Exception
             ErrorLog(ex)
@@ -210,7 +208,7 @@ Module mdlClient
             If Not DestnPath.EndsWith("\") Then DestnPath = DestnPath & "\"
             DestnPath = DestnPath & LoginResponse.ExeName
             gblvar.EXEName = DestnPath
-            gblvar.Product = CType(LoginResponse.Product, mdlCustom.eProduct)
+            gblvar.Product = LoginResponse.Product
             Dim sVersion As String = String.Empty
             If IO.File.Exists(DestnPath) Then sVersion = IO.File.GetLastWriteTime(DestnPath).ToString("dd MMM yyyy (hh:mm ") & IO.File.GetLastWriteTime(DestnPath).ToString("tt)").ToLower
             g_ofrmMainWnd.UpdEXETime(sVersion)
@@ -226,7 +224,7 @@ Module mdlClient
             Dim objReceived As New FileContent
             objReceived = Bytes2Struct(BytesRecd, objReceived.GetType)
             If objReceived.FileName = "" Then Exit Sub
-            If Not IsInsideDir(Application.StartupPath & "\Downloads\" & CType(objReceived.Product, eProduct).ToString, objReceived.FileName) Then Exit Sub
+            If Not IsInsideDir(Application.StartupPath & "\Downloads\" & objReceived.Product.ToString, objReceived.FileName) Then Exit Sub
             If m_htFiles.Contains(objReceived.FileName) Then
                 SyncLock m_htFiles
                     Dim oFileCont As clsFileCont = CType(m_htFiles(objReceived.FileName), clsFileCont)
@@ -248,10 +246,10 @@ Module mdlClient
                 m_htFiles.Remove(objReceived.FileName)
                 If gblvar.alDwnldedFiles Is Nothing Then gblvar.alDwnldedFiles = New ArrayList
                 gblvar.alDwnldedFiles.Add(objReceived.FileName.ToUpper)
-                Dim sDestDir As String = Application.StartupPath & "\Downloads\" & CType(objReceived.Product, eProduct).ToString
+                Dim sDestDir As String = Application.StartupPath & "\Downloads\" & objReceived.Product.ToString
                 If Not IO.Directory.Exists(sDestDir) Then IO.Directory.CreateDirectory(sDestDir)
                 oFileCont.WriteFile(sDestDir)
-                g_ofrmMainWnd.KillProgBar(objReceived.FileName, CType(objReceived.Product, eProduct))
+                g_ofrmMainWnd.KillProgBar(objReceived.FileName, objReceived.Product)
                 g_AppLog.Add(Now.ToString("HH:mm:ss.fff") & "| Killed ProgBar for " & objReceived.FileName)
             End If
         Catch ex As Exception
@@ -285,7 +283,6 @@ Module mdlClient
             ErrorLog(ex)
         End Try
     End Sub
-    Private cfdBytes() As Byte = New Byte() {}
 
     Private Function IsInsideDir(ByVal sBaseDir As String, ByVal sFileName As String) As Boolean
         Dim sBase As String = IO.Path.GetFullPath(sBaseDir).TrimEnd(IO.Path.DirectorySeparatorChar) & IO.Path.DirectorySeparatorChar
