@@ -65,7 +65,7 @@ Public Class clsFileCont
         'When Finally written to File the contents of the sorted list is combined into the File
 
         Dim stFilePacket As stFilePacket
-        Dim stFilePkt2 As stFilePacket
+        Dim stNewFilePacket As stFilePacket
 
         Try
             ' Chunks are grouped by their own FileName, but progress and WriteFile use the
@@ -79,14 +79,14 @@ Public Class clsFileCont
                 m_ht(stFileContent.FileName) = stFilePacket
                 RaiseEvent ShowProgress(m_sFileName, stFilePacket.al.Count)
             Else
-                stFilePkt2.al = New ArrayList
-                stFilePkt2.sl = New SortedList
-                stFilePkt2.al.Add(stFileContent) 'Add To Arraylist
-                stFilePkt2.sl.Add(stFileContent.SeqNo, stFileContent.FileContent)
-                m_ht.Add(stFileContent.FileName, stFilePkt2)
+                stNewFilePacket.al = New ArrayList
+                stNewFilePacket.sl = New SortedList
+                stNewFilePacket.al.Add(stFileContent) 'Add To Arraylist
+                stNewFilePacket.sl.Add(stFileContent.SeqNo, stFileContent.FileContent)
+                m_ht.Add(stFileContent.FileName, stNewFilePacket)
                 ' The file size is taken from the first chunk only.
                 m_FileSize = stFileContent.FileSize
-                RaiseEvent ShowProgress(m_sFileName, stFilePkt2.al.Count)
+                RaiseEvent ShowProgress(m_sFileName, stNewFilePacket.al.Count)
             End If
             m_iBytesRecd += stFileContent.NoOfBytes
             ' Each handled chunk takes one more from the queue, and this repeats until the
